@@ -179,7 +179,7 @@ Public Class GroupPropertyClass
         MyBase.SetObjectBase(objet)
         m_group = manobjet
     End Sub
-    Dim m_group As OBJGrp = Nothing
+    Friend m_group As OBJGrp = Nothing
 
     ''' <summary>
     ''' Each Shadows property with Browsable(False) hides that base setting from the property grid
