@@ -67,8 +67,8 @@ Public Class FormGroup
                 m_ListSelectedNames(i) = str
             Next i
 
-            'Don't ask confirmation if no objects from other groups have been added in the list
-            If objectsFromOtherGroups Then
+            'Ask confirmation on OK only, and only if objects from other groups have been added in the list
+            If objectsFromOtherGroups And warnOtherGroup Then
                 Dim nResp As MsgBoxResult
                 nResp = MsgBox(m_ResMan.GetString("RES_OBJ_FROM_OTHER_GROUP"), MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.Question, m_ResMan.GetString("RES_WARNING"))
 

@@ -60,6 +60,10 @@ Public Class TabGroup
         m_blnInitDone = False
         m_group = objmanage
         m_objwrp = obj
+        ' Emptied so that no change of view saves the previous object's ticks, and "not used"
+        ' cleared so that FillGroupTab checking it fills the list again.
+        lbElements.ItemsClear()
+        RadioShowNotUse.Checked = False
         Me.Init()
     End Sub
 

@@ -78,7 +78,8 @@ Public Partial Class UCGroup
                 m_ListSelectedNames(i) = strval
             Next
 
-            If btemp Then
+            ' Asked on OK only, not when the view changes.
+            If btemp And warnOtherGroup Then
                 Resp = MsgBox(m_ResMan.GetString("RES_OBJ_FROM_OTHER_GROUP"), MsgBoxStyle.Question Or MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, m_ResMan.GetString("RES_WARNING"))
                 If Resp = vbNo Then
                     Return False
@@ -180,6 +181,21 @@ Public Class GroupPropertyClass
         m_group = manobjet
     End Sub
     Friend m_group As OBJGrp = Nothing
+
+    ''' <summary>
+    ''' The group's members; CElementsEditor edits them from the property grid and writes the list
+    ''' itself, so the value it hands back is not used.
+    ''' </summary>
+    <System.ComponentModel.Editor(GetType(CElementsEditor), GetType(System.Drawing.Design.UITypeEditor))> _
+    Public Property Elements() As String
+        Get
+            Dim names() As String = Nothing
+            m_object.GroupGetListObjects(names)
+            Return String.Join(", ", names)
+        End Get
+        Set(ByVal value As String)
+        End Set
+    End Property
 
     ''' <summary>
     ''' Each Shadows property with Browsable(False) hides that base setting from the property grid

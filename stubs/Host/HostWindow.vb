@@ -44,13 +44,14 @@ Public Class HostWindow
         GroupList.SmallImageList = thumbnails
         GroupList.LargeImageList = thumbnails
         AddHandler GroupList.SelectedIndexChanged, Sub() If GroupList.SelectedIndices.Count > 0 Then ShowGroup(Groups(GroupList.SelectedIndices(0)))
+        AddHandler Grid.PropertyValueChanged, Sub() SelectedGroup().ShowTabElement(ElementTab)
         AddHandler GroupList.ItemChecked, Sub(s, e) Groups(e.Item.Index).m_objectwrp.IsGroupOpen = e.Item.Checked
 
         Dim tabs As New TabControl With {.Dock = DockStyle.Fill}
         tabs.TabPages.Add(ElementTab)
         Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 34}
         For Each action As KeyValuePair(Of String, Action) In New Dictionary(Of String, Action) From {
-                {"Modify", Sub() SelectedGroup()?.Modify()}, {"Save", AddressOf SavePage}, {"Load", AddressOf LoadPage}, {"Export", AddressOf ExportPage}}
+                {"Modify", AddressOf ModifyGroup}, {"Save", AddressOf SavePage}, {"Load", AddressOf LoadPage}, {"Export", AddressOf ExportPage}}
             Dim button As New Button With {.Text = action.Key}
             Dim run As Action = action.Value
             AddHandler button.Click, Sub() run()
@@ -70,6 +71,13 @@ Public Class HostWindow
         If GroupList.SelectedIndices.Count = 0 Then Return Nothing
         Return Groups(GroupList.SelectedIndices(0))
     End Function
+
+    ' The dialog may rename the group, so its tab and settings are shown again.
+    Public Sub ModifyGroup()
+        If SelectedGroup() Is Nothing Then Exit Sub
+        SelectedGroup().Modify()
+        ShowGroup(SelectedGroup())
+    End Sub
 
     ' As the editor does when an element is selected: its tab and its settings.
     Public Sub ShowGroup(ByVal grp As OBJGrp)
