@@ -38,10 +38,10 @@ Public Class FormGroup
     End Sub
 
     Private Sub ButOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButOk.Click
-        m_objwrp.isInitialyvisible = chkDisplayAppear.Checked
         If Not SaveObjectList(True) Then
             Exit Sub
         End If
+        m_objwrp.isInitialyvisible = chkDisplayAppear.Checked
         m_objwrp.groupsetlistobjects(m_ListSelectedNames)
         DialogResult = Windows.Forms.DialogResult.OK
     End Sub
@@ -72,8 +72,8 @@ Public Class FormGroup
                 Dim nResp As MsgBoxResult
                 nResp = MsgBox(m_ResMan.GetString("RES_OBJ_FROM_OTHER_GROUP"), MsgBoxStyle.Critical Or MsgBoxStyle.YesNo Or MsgBoxStyle.Question, m_ResMan.GetString("RES_WARNING"))
 
-                ' No keeps the dialog open and leaves the member list unwritten, but
-                ' ButOk_Click has already stored the visibility flag.
+                ' No keeps the dialog open and leaves the member list and the visibility
+                ' flag unwritten.
                 If nResp = MsgBoxResult.No Then
                     Return False
                 End If
