@@ -41,7 +41,6 @@ Public Class HostWindow
             thumbnails.Images.Add(bmp)
             GroupList.Items.Add(name & " (" & grp.GetPresetName() & ")", Groups.Count - 1)
         Next
-        GroupList.SmallImageList = thumbnails
         GroupList.LargeImageList = thumbnails
         AddHandler GroupList.SelectedIndexChanged, Sub() If GroupList.SelectedIndices.Count > 0 Then ShowGroup(Groups(GroupList.SelectedIndices(0)))
         AddHandler Grid.PropertyValueChanged, Sub() SelectedGroup().ShowTabElement(ElementTab)
