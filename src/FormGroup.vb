@@ -131,7 +131,7 @@ Public Class FormGroup
         ElseIf Not vh.IsObjectNameValid(m_kernel, txtName.Text) Then
             MsgBox(m_ResMan.GetString("RES_BAD_JAVASCRIPT_NAME"), MsgBoxStyle.Exclamation, m_ResMan.GetString("RES_ERROR"))
             e.Cancel = True
-        ElseIf (m_kernel.IsObjectNameExist(txtName.Text) = -1) Or (txtName.Text = "Page") Then
+        ElseIf (m_kernel.IsObjectNameExist(txtName.Text) = -1 And txtName.Text <> m_group.ObjectName) Or (txtName.Text = "Page") Then
             MsgBox(m_ResMan.GetString("RES_BAD_NAME_EXISTS"), MsgBoxStyle.Exclamation, m_ResMan.GetString("RES_ERROR"))
             e.Cancel = True
         Else
@@ -195,7 +195,7 @@ Public Class FormGroup
             If objwrp IsNot Nothing Then
                 objinfo = objwrp.info
             End If
-            If Not objwrp.isGroup Then
+            If objwrp IsNot Nothing AndAlso Not objwrp.isGroup Then
                 If objwrp.groupName = "" Then
                     lbElements.Add(strAllObjectNames(i), objinfo, False, m_hbitmaps(i))
                 ElseIf objwrp.groupName = m_group.ObjectName Then

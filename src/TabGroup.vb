@@ -86,7 +86,7 @@ Public Class TabGroup
         ElseIf Not vbHelp.IsObjectNameValid(m_kernel, txtName.Text) Then
             MsgBox(m_ResMan.GetString("RES_BAD_JAVASCRIPT_NAME"), MsgBoxStyle.Exclamation, m_ResMan.GetString("RES_ERROR"))
             e.Cancel = True
-        ElseIf m_kernel.IsObjectNameExist(txtName.Text) = True Or txtName.Text = "Page" Then
+        ElseIf (m_kernel.IsObjectNameExist(txtName.Text) = True And txtName.Text <> m_group.ObjectName) Or txtName.Text = "Page" Then
             MsgBox(m_ResMan.GetString("RES_BAD_NAME_EXISTS"), MsgBoxStyle.Exclamation, m_ResMan.GetString("RES_ERROR"))
             e.Cancel = True
         Else
@@ -139,7 +139,7 @@ Public Class TabGroup
             caption = ""
             m_kernel.GetObjectFromName(tabObjNames(i), iobj)
             If Not iobj Is Nothing Then caption = iobj.Info
-            If Not iobj.isGroup Then
+            If Not iobj Is Nothing AndAlso Not iobj.isGroup Then
 
                 If iobj.groupName = "" Then
                     lbElements.Add(tabObjNames(i), caption, False, m_hbitmaps(i))
@@ -187,11 +187,17 @@ Public Class TabGroup
 
     Private Sub ElementsCheckChanged()
         If Not m_blnInitDone Then Exit Sub
-        ' The undo snapshot is taken before the group's member list is changed.
-        m_kernel.PushUndoModifyObject(m_objwrp, False)
         If Not Me.SaveObjectList(True) Then
+            ' The declined tick is taken back: the list is filled again with the group's members.
+            m_blnInitDone = False
+            m_objwrp.GroupGetListObjects(m_ListSelectedNames)
+            Me.RefreshElementList(RadioShowAll.Checked)
+            Me.SelectItemsFromList(m_ListSelectedNames)
+            m_blnInitDone = True
             Exit Sub
         End If
+        ' The undo snapshot is taken before the group's member list is changed.
+        m_kernel.PushUndoModifyObject(m_objwrp, False)
         m_objwrp.GroupSetListObjects(m_ListSelectedNames)
     End Sub
 

@@ -134,7 +134,7 @@ Public Partial Class UCGroup
                 info = lmobj.Info
             End If
             ' Groups are never offered, so a group cannot contain another group.
-            If lmobj.isGroup = False Then
+            If lmobj Is Nothing = False AndAlso lmobj.isGroup = False Then
                 If lmobj.groupName = "" Then
                     lbElements.Add(list(i), info, False, m_hbitmaps(i))
                 ElseIf lmobj.groupName = m_group.ObjectName Then
@@ -210,14 +210,14 @@ Public Shadows ReadOnly Property Maximize() As Boolean
     <System.ComponentModel.Browsable(False)> _
 Public Shadows ReadOnly Property X() As Integer
         Get
-            Return MyBase.Width
+            Return MyBase.X
         End Get
     End Property
 
     <System.ComponentModel.Browsable(False)> _
     Public Shadows ReadOnly Property Y() As Integer
         Get
-            Return MyBase.Height
+            Return MyBase.Y
         End Get
     End Property
 

@@ -28,6 +28,22 @@ Public Class GroupTests
         list.SetItemChecked(list.Items.IndexOf(name), True)
     End Sub
 
+    ' Answers each message box shown while it runs, as a user would, so that no test waits on one.
+    Private Function Answering(ByVal result As DialogResult) As Timer
+        Dim timer As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler timer.Tick, Sub() Application.OpenForms.OfType(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.DialogResult = result)
+        Return timer
+    End Function
+
+    ' Leaves the name box as a user would; True when the name is refused.
+    Private Function Refused(ByVal box As TextBox) As Boolean
+        Dim e As New CancelEventArgs
+        Using Answering(DialogResult.OK)
+            GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {e})
+        End Using
+        Return e.Cancel
+    End Function
+
     <Fact> Public Sub InitMakesAVirtualGroupWithoutShowAndHide()
         Dim obj As CLMObject = Group(0).m_objectwrp
         Dim names() As String = Nothing, descriptions() As String = Nothing
@@ -93,6 +109,8 @@ Public Class GroupTests
         ' The dialog fills itself when it is activated, which a window manager would do.
         GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {EventArgs.Empty})
         Assert.Equal("Menu1,Text1,Image1", Listed(frm.lbElements))
+        ' The group's own name, left unchanged, is not taken for another element's.
+        Assert.False(Refused(frm.txtName))
         frm.RadioShowAll.Checked = True
         Assert.Equal("Menu1,Form1  (Group2),Text1,Image1", Listed(frm.lbElements))
         frm.RadioShowNotUse.Checked = True
@@ -112,6 +130,23 @@ Public Class GroupTests
         Tick(tab.lbElements, "Text1")
         Assert.Equal(1, m_host.Kernel.UndoSteps)
         Assert.Equal("Text1", Members(Group(0)))
+        Assert.False(Refused(tab.txtName))
+    End Sub
+
+    <Fact> Public Sub TabTakesBackATickDeclinedForAnotherGroupsElement()
+        Group(1).m_objectwrp.GroupSetListObjects({"Form1"})
+        m_host.ShowGroup(Group(0))
+        Dim tab As TabGroup = m_host.ElementTab.Controls(0)
+        tab.RadioShowAll.Checked = True
+        Dim undo As Integer = m_host.Kernel.UndoSteps
+        Using Answering(DialogResult.No)
+            Tick(tab.lbElements, "Form1  (Group2)")
+            Assert.Equal(undo, m_host.Kernel.UndoSteps)
+            Assert.Empty(tab.lbElements.CheckedIndices)
+            Tick(tab.lbElements, "Text1")
+        End Using
+        Assert.Equal("Text1", Members(Group(0)))
+        Assert.Equal("Form1", Members(Group(1)))
     End Sub
 
     <Fact> Public Sub TabReusedForAnotherGroupShowsThatGroupsMembers()

@@ -86,6 +86,8 @@ Namespace LMWebCreatorKernelRes11
             m_checked.Remove(GetNameItem(ice.Index))
             If ice.NewValue = CheckState.Checked Then m_checked.Insert(0, GetNameItem(ice.Index))
             RaiseEvent CheckedItemsChanged()
+            ' A tick that a handler took back, or set again after filling the list anew, stands.
+            ice.NewValue = If(m_checked.Contains(GetNameItem(ice.Index)), CheckState.Checked, CheckState.Unchecked)
         End Sub
     End Class
 
