@@ -171,19 +171,19 @@ Public Class FormGroup
     Public Sub RefreshElementList(ByVal showAll As Boolean)
         lbElements.ItemsClear()
         Dim i As Object
-        Dim aryTypeObjects() As String
+        Dim arySelectedNames() As String
         Dim strAllObjectNames() As String
-        Dim intAllObjectInfo() As Integer
-        Dim hbitmaps() As Integer
+        Dim intAllObjectTypes() As Integer
+        Dim intAllObjectIndexes() As Integer
 
-        'Max info length in the form
-        Dim maxLenInfo As Integer
+        'Size of the element icons
+        Dim bitmapSize As Integer
 
         ' An ItemHeight of 18 gives 16.
-        maxLenInfo = lbElements.ItemHeight - 2
-        m_kernel.GetListObjectNameFull(strAllObjectNames, intAllObjectInfo, hbitmaps, m_hbitmaps, maxLenInfo, maxLenInfo)
+        bitmapSize = lbElements.ItemHeight - 2
+        m_kernel.GetListObjectNameFull(strAllObjectNames, intAllObjectTypes, intAllObjectIndexes, m_hbitmaps, bitmapSize, bitmapSize)
 
-        m_objwrp.groupgetlistobjects(aryTypeObjects)
+        m_objwrp.groupgetlistobjects(arySelectedNames)
 
         lbElements.BeginUpdate()
         ' Stops at index 1, so entry 0 is never listed; m_hbitmaps is read with the same index

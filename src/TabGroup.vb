@@ -123,10 +123,10 @@ Public Class TabGroup
         Dim i As Object
         Dim tabSelectedNames() As String
         Dim tabObjNames() As String
-        Dim hdc As Integer = lbElements.ItemHeight - 2
-        Dim tabObjData1() As Integer
-        Dim tabObjData2() As Integer
-        m_kernel.GetListObjectNameFull(tabObjNames, tabObjData1, tabObjData2, m_hbitmaps, hdc, hdc)
+        Dim bitmapSize As Integer = lbElements.ItemHeight - 2
+        Dim tabObjTypes() As Integer
+        Dim tabObjIndexes() As Integer
+        m_kernel.GetListObjectNameFull(tabObjNames, tabObjTypes, tabObjIndexes, m_hbitmaps, bitmapSize, bitmapSize)
 
         m_objwrp.GroupGetListObjects(tabSelectedNames)
 

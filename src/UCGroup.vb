@@ -53,14 +53,14 @@ Public Partial Class UCGroup
     End Sub
 
     Private Function SaveObjectList(ByVal warnOtherGroup As Boolean) As Boolean
-        Dim btemp As Boolean = False
+        Dim objectsFromOtherGroups As Boolean = False
         Dim i As Integer
         Dim strval As String
         Dim Resp As Integer
 
         ' An empty list leaves m_ListSelectedNames unchanged and returns True.
         If lbElements.Items.Count > 0 Then
-            btemp = False
+            objectsFromOtherGroups = False
             ' With no items checked this becomes an empty array, which clears the group on OK.
             ReDim m_ListSelectedNames(lbElements.CheckedItemsCount - 1)
             For i = 0 To lbElements.CheckedItemsCount - 1
@@ -72,14 +72,14 @@ Public Partial Class UCGroup
                 ' RefreshElementList. Any hit means an object owned by another group was ticked.
                 If ((strval.IndexOf("  (") <> -1) And strval.EndsWith(")") = True) Then
                     strval = strval.Substring(0, strval.IndexOf("  ("))
-                    btemp = True
+                    objectsFromOtherGroups = True
                 End If
 
                 m_ListSelectedNames(i) = strval
             Next
 
             ' Asked on OK only, not when the view changes.
-            If btemp And warnOtherGroup Then
+            If objectsFromOtherGroups And warnOtherGroup Then
                 Resp = MsgBox(m_ResMan.GetString("RES_OBJ_FROM_OTHER_GROUP"), MsgBoxStyle.Question Or MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, m_ResMan.GetString("RES_WARNING"))
                 If Resp = vbNo Then
                     Return False
@@ -153,20 +153,20 @@ Public Partial Class UCGroup
     Sub SelectItemsFromList(ByRef list() As String)
         Dim i As Integer
         Dim j As Integer
-        Dim t As String
+        Dim nameItem As String
         Dim nom As String
 
         If list Is Nothing = True Then Exit Sub
         For i = 0 To UBound(list)
             For j = 0 To lbElements.Items.Count - 1
-                t = lbElements.GetNameItem(j)
+                nameItem = lbElements.GetNameItem(j)
                 nom = list(i)
                 ' The suffix is stripped so the saved bare names still match decorated items.
-                If ((t.IndexOf("  (") <> -1) And t.EndsWith(")") = True) Then
-                    t = t.Substring(0, t.IndexOf("  ("))
+                If ((nameItem.IndexOf("  (") <> -1) And nameItem.EndsWith(")") = True) Then
+                    nameItem = nameItem.Substring(0, nameItem.IndexOf("  ("))
                 End If
 
-                If (nom = t) Then lbElements.SetItemChecked(j, True)
+                If (nom = nameItem) Then lbElements.SetItemChecked(j, True)
             Next
         Next
     End Sub
