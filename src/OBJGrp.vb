@@ -88,8 +88,7 @@ Public Class OBJGrp
             ' Save writes 1 for open and 0 for closed; CType turns "1" into True and "0" into
             ' False.
             fio.LoadStringW(str)
-            Dim state As Boolean = CType(str, Boolean)
-            m_objectwrp.IsGroupOpen = state
+            m_objectwrp.IsGroupOpen = CType(str, Boolean)
         Catch
             ' On an unreadable value IsGroupOpen keeps its previous state.
             Return False
@@ -147,7 +146,7 @@ Public Class OBJGrp
         If lname Is Nothing Then
             Return False
         End If
-        Dim i, j, k As Integer
+        Dim j, k As Integer
         k = 0
         ' Index 0 of the name list is never listed.
         For j = 1 To lname.Count - 1
@@ -165,9 +164,7 @@ Public Class OBJGrp
             Dim mgobj As CLMManageObject = m_kernelmanage.GetManageObjectFromName(m_kernel, lname(j))
 
             If mgobj IsNot Nothing Then
-                Dim s As String
-                s = mgobj.GetType().Name
-                If s = "LMForm" Then
+                If mgobj.GetType().Name = "LMForm" Then
                     Continue For
                 End If
             End If
